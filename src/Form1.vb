@@ -5,7 +5,7 @@ Public Class Form1
     End Sub
 
     Private Sub OpenBandage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenBandage.Click
-
+        Bandage.Show()
     End Sub
 
 End Class
