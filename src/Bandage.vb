@@ -122,62 +122,74 @@ Public Class Bandage
     Sub joiner()
         Dim infolength As FileInfo 'Creates the FileInfo Instance, giving you access to all the file information
         Dim variable As String = infile
-        Dim x As Integer
+        Dim x As Long
         Dim start As Integer = 1
-        Dim previousfile As FileStream
-        ' FileMode.Create overwrites any existing file with the output name.
-        Dim fin As New FileStream(outfile, FileMode.Create) 'Creates a file by the name of the output file that would be called and then called by the binary writer
-        Dim bw As New BinaryWriter(fin)
-        Dim dot As String()
-        Dim ncase As String = ""
-        'Identifies the type of file being presented by its extension and removes the extension from the base name
-        variable = variable.Replace(".1", "")
-        dot = infile.Split(".")
-        If dot(dot.Length - 1).Equals("01") Then
-            ncase = "0"
-            variable = variable.Replace(".01", "")
-        ElseIf dot(dot.Length - 1).Equals("001") Then
-            ncase = "00"
-            variable = variable.Replace(".001", "")
-        End If
-        ' Parts are read in numeric order until the first missing number, so a gap in the series
-        ' ends the join early without an error.
-        Do While File.Exists(variable & "." & ncase & start)
-            ' This runs on the worker thread, so the label has to be updated through Invoke on the
-            ' form's thread.
-            Me.Invoke(threadLabel, variable & "." & ncase & start)
-            infolength = New FileInfo(variable & "." & ncase & start) 'Declares the new information of the file and every iteration of it's information, this is called a new object
-            x = infolength.Length 'Sets the varaible to the value of the length of the file
-            Dim val As String = variable & "." & ncase & start
-            previousfile = New FileStream(val, FileMode.Open) 'Sets the new instance of the file you wish to call, the name and the method
-            Dim br As New BinaryReader(previousfile) 'Declares the binary reader as the previous file instance's version
-            ' Parts are copied in chunks of at most ten million bytes. A 25,000,000 byte part is
-            ' written as 10,000,000 twice, then 5,000,000. A part of exactly 20,000,000 bytes gets
-            ' one loop pass, and the final write covers the second 10,000,000.
-            If x > 10000000 Then 'Determines if the file is small enough to not be overbwhelming for the on going binary write\reads
-                Do While x - 10000000 > 0 'If the file is larger than ten million bites, it pulls this section
-                    bw.Write(br.ReadBytes(10000000), 0, 10000000) 'Read ten million bites and write ten million bites writes to the out put file from the one being drawn,  the 0 is where it starts and the ten million is how many it writes
-                    x = x - 10000000 'Every time the program reads this function it decreases the how many bites are left to write to the  output file
-                Loop
-                bw.Write(br.ReadBytes(x), 0, x) 'Once it reaches under ten million bites it reads how many ever bites to go in x then writes to the file starting at 0 and writing x bites, the same integer we defined earlier.
-            Else
-                bw.Write(br.ReadBytes(x), 0, x) 'If the file is under ten million bites it is handled in the first runthrough
+        Dim previousfile As FileStream = Nothing
+        Dim fin As FileStream = Nothing
+        Try
+            ' FileMode.Create overwrites any existing file with the output name.
+            fin = New FileStream(outfile, FileMode.Create) 'Creates a file by the name of the output file that would be called and then called by the binary writer
+            Dim bw As New BinaryWriter(fin)
+            Dim dot As String()
+            Dim ncase As String = ""
+            'Identifies the type of file being presented by its extension and removes the extension from the base name
+            If variable.EndsWith(".1") Then variable = variable.Remove(variable.Length - 2)
+            dot = infile.Split(".")
+            If dot(dot.Length - 1).Equals("01") Then
+                ncase = "0"
+                variable = variable.Remove(variable.Length - 3)
+            ElseIf dot(dot.Length - 1).Equals("001") Then
+                ncase = "00"
+                variable = variable.Remove(variable.Length - 4)
             End If
-            'What follows is a file naming method for the input files
-            If (start = 9 Or start = 99) And (ncase.Equals("00") Or ncase.Equals("0")) Then
-                If ncase.Equals("00") Then
-                    ncase = "0"
-                ElseIf ncase.Equals("0") Then
-                    ncase = ""
+            ' Parts are read in numeric order until the first missing number, so a gap in the series
+            ' ends the join early without an error.
+            Do While File.Exists(variable & "." & ncase & start)
+                ' This runs on the worker thread, so the label has to be updated through Invoke on the
+                ' form's thread.
+                Me.Invoke(threadLabel, variable & "." & ncase & start)
+                infolength = New FileInfo(variable & "." & ncase & start) 'Declares the new information of the file and every iteration of it's information, this is called a new object
+                x = infolength.Length 'Sets the varaible to the value of the length of the file
+                Dim val As String = variable & "." & ncase & start
+                previousfile = New FileStream(val, FileMode.Open, FileAccess.Read) 'Sets the new instance of the file you wish to call, the name and the method
+                Dim br As New BinaryReader(previousfile) 'Declares the binary reader as the previous file instance's version
+                ' Parts are copied in chunks of at most ten million bytes. A 25,000,000 byte part is
+                ' written as 10,000,000 twice, then 5,000,000. A part of exactly 20,000,000 bytes gets
+                ' one loop pass, and the final write covers the second 10,000,000.
+                If x > 10000000 Then 'Determines if the file is small enough to not be overbwhelming for the on going binary write\reads
+                    Do While x - 10000000 > 0 'If the file is larger than ten million bites, it pulls this section
+                        bw.Write(br.ReadBytes(10000000), 0, 10000000) 'Read ten million bites and write ten million bites writes to the out put file from the one being drawn,  the 0 is where it starts and the ten million is how many it writes
+                        x = x - 10000000 'Every time the program reads this function it decreases the how many bites are left to write to the  output file
+                    Loop
+                    bw.Write(br.ReadBytes(x), 0, x) 'Once it reaches under ten million bites it reads how many ever bites to go in x then writes to the file starting at 0 and writing x bites, the same number we defined earlier.
+                Else
+                    bw.Write(br.ReadBytes(x), 0, x) 'If the file is under ten million bites it is handled in the first runthrough
                 End If
-            End If
-            start += 1 'Adds one to the start value
-            br.Close() 'Closes the file after it has completed the draw and then starts the next file read
-            previousfile.Dispose()
-        Loop
-        bw.Close()
-        fin.Dispose()
-        MsgBox("Patched up and good to go!")
+                'What follows is a file naming method for the input files
+                If (start = 9 Or start = 99) And (ncase.Equals("00") Or ncase.Equals("0")) Then
+                    If ncase.Equals("00") Then
+                        ncase = "0"
+                    ElseIf ncase.Equals("0") Then
+                        ncase = ""
+                    End If
+                End If
+                start += 1 'Adds one to the start value
+                br.Close() 'Closes the file after it has completed the draw and then starts the next file read
+                previousfile.Dispose()
+            Loop
+            bw.Close()
+            fin.Dispose()
+            MsgBox("Patched up and good to go!")
+        Catch exc As Exception
+            ' An error such as a full disk closes the files and ends the join. On a full disk,
+            ' closing the output fails once more, yet the output is closed.
+            If previousfile IsNot Nothing Then previousfile.Dispose()
+            Try
+                If fin IsNot Nothing Then fin.Dispose()
+            Catch
+            End Try
+            MsgBox("ERROR!")
+        End Try
     End Sub
 
 End Class

@@ -125,11 +125,22 @@ Public Class FreddyandBettyTests
         Assert.Equal(WinPath(""), Ctl(saw, "OutputFolder").Text)
         Assert.True(Ctl(saw, "Start").Enabled)
         Ctl(saw, "CustomMB").Text = "1"
-        Dim pieces = Chop(saw, "data.bin")
+        ' Another program reading the file does not stop the split.
+        Dim pieces As List(Of Byte())
+        Using reader As New FileStream(Path.Combine(folder, "data.bin"), FileMode.Open, FileAccess.Read, FileShare.Read)
+            pieces = Chop(saw, "data.bin")
+        End Using
         Assert.Equal({1000000, 1000000, 500000}, pieces.Select(Function(piece) piece.Length))
         Assert.Equal(data, pieces.SelectMany(Function(piece) piece))
         Assert.Equal(3, Ctl(saw, "ProgressBar1").Maximum)
         Assert.Equal(3, Ctl(saw, "ProgressBar1").Value)
+        ' While a split runs (its worker waits here on its first Invoke), a new file does not
+        ' enable Start for a second one.
+        MakeFile("next.bin", 10)
+        Ctl(saw, "Start").PerformClick()
+        DropFile(saw, "next.bin")
+        Assert.False(Ctl(saw, "Start").Enabled)
+        CloseWorkerBox()
     End Sub
 
     <Fact>
@@ -179,6 +190,12 @@ Public Class FreddyandBettyTests
         Assert.Equal({"ERROR!"}, shown)
         Assert.True(Ctl(saw, "Start").Enabled)
         Assert.False(File.Exists(Path.Combine(folder, "data.bin.1")))
+        ' A folder that does not exist ends the split in "ERROR!", and Start comes back.
+        Ctl(saw, "CustomMB").Text = "1"
+        Ctl(saw, "OutputFolder").Text = WinPath("missing/")
+        Ctl(saw, "Start").PerformClick()
+        Assert.Equal("ERROR!", CloseWorkerBox())
+        WaitFor(Function() Ctl(saw, "Start").Enabled)
     End Sub
 
     <Fact>
@@ -192,6 +209,20 @@ Public Class FreddyandBettyTests
         Assert.True(Ctl(betty, "Submit").Enabled)
         Assert.Equal(parts.SelectMany(Function(part) part), Stat(betty, "data.bin"))
         Assert.Equal("data.bin.3", Ctl(betty, "Label4").Text)
+        ' A ".1" elsewhere in the name stays, and a part that another program reads still joins.
+        Dim notes = {MakeFile("notes.1.txt.1", 30), MakeFile("notes.1.txt.2", 20)}
+        DropFile(betty, "notes.1.txt.1")
+        Using reader As New FileStream(Path.Combine(folder, "notes.1.txt.2"), FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal(notes.SelectMany(Function(part) part), Stat(betty, "notes.1.txt"))
+        End Using
+        ' A part over 2 GB, as a DVD's, joins too; its holes cost no disk, and the output is dropped.
+        Using part As New FileStream(Path.Combine(folder, "dvd.iso.1"), FileMode.Create)
+            part.SetLength(2200000000L)
+        End Using
+        DropFile(betty, "dvd.iso.1")
+        Ctl(betty, "OutputFile").Text = "/dev/null"
+        Ctl(betty, "Submit").PerformClick()
+        Assert.Equal("Patched up and good to go!", CloseWorkerBox())
     End Sub
 
     <Fact>
