@@ -20,7 +20,7 @@ Public Class Bandage
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.All
     End Sub
 
-    Private Sub ListBox1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, StartFile.DragDrop
+    Private Sub Form_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, StartFile.DragDrop
         'Handles verifying when the files if in the right format or not
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Dim collect As Object = e.Data.GetData(DataFormats.FileDrop)

@@ -32,7 +32,7 @@ Public Class Chainsaw
         End If
     End Sub
 
-    Private Sub ChooseINputFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChooseInputFile.Click
+    Private Sub ChooseInputFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChooseInputFile.Click
         OpenFileDialog1.Filter = "All Files|*.*"
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             InputFile.Text = OpenFileDialog1.FileName
@@ -202,7 +202,7 @@ Public Class Chainsaw
     End Sub
 
     ' Handle the DragDrop event.
-    Private Sub ListBox1_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, InputFile.DragDrop
+    Private Sub Form_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, InputFile.DragDrop
 
         ' Only the first of several dropped files is used.
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
