@@ -38,7 +38,6 @@ Public Class Chainsaw
             InputFile.Text = OpenFileDialog1.FileName
             Dim pathArray() As String = OpenFileDialog1.FileName.Split("\")
             filename = pathArray(pathArray.Length - 1)
-            Array.Clear(pathArray, 0, pathArray.Length)
             OutputFolder.Text = OpenFileDialog1.FileName.Remove(OpenFileDialog1.FileName.Length - filename.Length)
         End If
 
